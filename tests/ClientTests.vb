@@ -10,13 +10,9 @@ Public Class ClientTests
 
     <Fact>
     Public Sub CallsFailWhenNothingListensAtURL()
-        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        oListener.Start()
-        Dim iPort As Integer = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
-        oListener.Stop()
         Dim oWebFIO As New clsMUGPDAWebFIO
         Dim oFileData() As Byte = Nothing, bFound As Boolean = True
-        oWebFIO.URL = "http://127.0.0.1:" & iPort & "/fio.asmx"
+        oWebFIO.URL = "http://127.0.0.1:" & ServiceTests.FreePort() & "/fio.asmx"
 
         Assert.Equal(1, oWebFIO.ReadFile(False, "a.txt", oFileData))
         Assert.StartsWith("Error (MUGPDAWebFIO.clsMUGPDAWebFIO.ReadFile): ", oWebFIO.LastError())

@@ -8,14 +8,18 @@ Public Class ServiceTests
     Private ReadOnly m_oWebFIO As New clsMUGPDAWebFIO
     Private ReadOnly m_oFIO As New FIOService.FIOService
 
-    Public Sub New()
+    'FreePort gives a loopback port that nothing listens at
+    Public Shared Function FreePort() As Integer
         Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         oListener.Start()
-        Dim iPort As Integer = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        FreePort = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
         oListener.Stop()
+    End Function
+
+    Public Sub New()
         Directory.CreateDirectory(m_sStore)
         File.WriteAllText(Path.Combine(m_sStore, "a.txt"), "hello")
-        m_oService = New FIOServiceStandIn.FIOServiceStandIn(iPort, m_sStore)
+        m_oService = New FIOServiceStandIn.FIOServiceStandIn(FreePort(), m_sStore)
         m_oService.Start()
         m_oWebFIO.URL = m_oService.URL
         m_oFIO.Url = m_oService.URL

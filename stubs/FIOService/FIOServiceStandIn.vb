@@ -72,11 +72,9 @@ Public Class FIOServiceStandIn
             Select Case sOp.Substring(0, 1)
                 Case "R"
                     oResponse.Add(New XElement(FIO + "C", Convert.ToBase64String(File.ReadAllBytes(sPath))))
-                Case "W"
-                    File.WriteAllBytes(sPath, Convert.FromBase64String(oRequest.Element(FIO + "C").Value))
-                Case "A"
+                Case "W", "A"
                     Dim oData() As Byte = Convert.FromBase64String(oRequest.Element(FIO + "C").Value)
-                    Using oFile As New FileStream(sPath, FileMode.Append)
+                    Using oFile As New FileStream(sPath, If(sOp.StartsWith("W"), FileMode.Create, FileMode.Append))
                         oFile.Write(oData, 0, oData.Length)
                     End Using
                 Case "X"
