@@ -109,9 +109,9 @@ Error_Trap:
         If m_oFIO Is Nothing Then
             m_oFIO = New FIOService.FIOService
             m_oFIO.Url = m_sURL
-            ' A value of -1 removes the time limit, so each call waits until the server answers or
+            ' Infinite removes the time limit, so each call waits until the server answers or
             ' the connection fails.
-            m_oFIO.Timeout = -1
+            m_oFIO.Timeout = System.Threading.Timeout.Infinite
         End If
 
         If m_oFIO Is Nothing Then
