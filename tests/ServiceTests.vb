@@ -1,4 +1,4 @@
-' Each job of the library and of FIOService.FIOService, against the service's stand-in in stubs/
+' What the library and FIOService.FIOService do, against the service's stand-in in stubs/
 ' started in-process on a free loopback port.
 Public Class ServiceTests
     Implements IDisposable
